@@ -22,7 +22,7 @@ Public Class ProcessBook
     Public Property [FindStyleID] As Integer
     Public Property [PublishingProfile] As ObjectBrief
     Public Property [CreateNewBook] As Boolean
-    Public Property [NewBook] As Book
+    Public Property [NewBook] As AuthorIT.API.Dto.Book
     Public Property [VariantCriteria] As List(Of AuthorIT.API.Dto.VariableAssignment)
     Public Property IncludeVariantTopics As Boolean
     Public Property [IncludeTopicText] As Boolean

@@ -731,9 +731,10 @@ Public Class aitextrapi_maintenance
                             AppendCSV(TopicUpdated)
                             WriteCSVFile()
                         End If
-
-                        TopicsUpdated += 1
                     End If
+
+                    ' Every processed object counts toward the trial limit, topics and books alike.
+                    TopicsUpdated += 1
 
                     ' Show progress
                     ProgressForm.Refresh()
@@ -1183,7 +1184,7 @@ Public Class aitextrapi_maintenance
                 Logs.WriteLogDebug(1, "Graphics Sub Folder: " & GraphicsSubFolder)
 
                 'For each file object, store the file name it references based on the print, help and web tabs in author-it.
-                Dim ResolvedGraphicsSubFolder As String = LibraryPath & GraphicsSubFolder
+                Dim ResolvedGraphicsSubFolder As String = LibraryPath & "\" & GraphicsSubFolder
 
                 For Each FileObject As Dto.File In foundFileObjects
                     Logs.WriteLogDebug(2, "    " & FileObject.ObjectId)
@@ -1207,9 +1208,8 @@ Public Class aitextrapi_maintenance
 
                 'Get files in Graphics folder.
                 Logs.WriteLogDebug(1, "Checking files in Graphics folder: " & ResolvedGraphicsSubFolder)
-                ' The folder is LibraryPath and the subfolder text joined with no separator.
-                ' "C:\Lib" and "\Graphics" give "C:\Lib\Graphics", so the subfolder text needs its
-                ' own leading backslash.
+                ' The folder is LibraryPath and the subfolder text joined with a backslash, as the
+                ' dialog checks it: "C:\Lib" and "Graphics" give "C:\Lib\Graphics".
                 Dim dirInfo As New IO.DirectoryInfo(ResolvedGraphicsSubFolder)
                 ' GetFiles lists only files directly in this folder; files in its subfolders are
                 ' not checked.
@@ -1231,9 +1231,9 @@ Public Class aitextrapi_maintenance
                         Exit Sub
                     End If
 
-                    ' GetFullPath normalises the folder the same way AddFileObjectFileName does,
-                    ' so both sides of the lookup are built alike.
-                    Dim FullFilePath As String = IO.Path.GetFullPath(ResolvedGraphicsSubFolder) & "\" & graphicsFile.Name
+                    ' The whole path goes through GetFullPath, as AddFileObjectFileName builds its
+                    ' keys, so both sides of the lookup are built alike.
+                    Dim FullFilePath As String = IO.Path.GetFullPath(ResolvedGraphicsSubFolder & "\" & graphicsFile.Name)
                     Logs.WriteLogDebug(3, FullFilePath)
 
 
@@ -1526,6 +1526,9 @@ Public Class aitextrapi_maintenance
                 Else
                     Exit Sub
                 End If
+
+                ' The class-level counter is shared with the file reports, so it starts again here.
+                ObjectCount = 0
 
                 Dim variables = New List(Of Variable)
 

@@ -16,6 +16,11 @@ Public Module General
     Public Sub UpgradeSettings()
         If My.Settings.UpgradeRequired Then
             My.Settings.Upgrade()
+            ' Each setting is set to its own value, so that Save writes the defaults too: Mono's Save
+            ' writes a setting that was never set as blank.
+            For Each Setting As Configuration.SettingsProperty In My.Settings.Properties
+                My.Settings(Setting.Name) = My.Settings(Setting.Name)
+            Next
             My.Settings.UpgradeRequired = False
             My.Settings.Save()
         End If

@@ -57,7 +57,6 @@ Friend Class HostSession
     Public Sub New(ByVal Library As TestLibrary)
         Me.Library = Library
         aitextrapi_maintenance.My.Settings.Key = ""
-        aitextrapi_maintenance.My.Settings.DefChangeToReleaseStateIndex = "0"
         Plugin = New aitextrapi_maintenance.aitextrapi_maintenance(Proxy)
     End Sub
 

@@ -43,6 +43,15 @@ Namespace AuthorIT.API.Services
         Friend Property Library As Store.Library
     End Class
 
+    ''' <summary>Gets a copy of one kind of object; only the update calls change the library.</summary>
+    Public MustInherit Class ObjectService(Of T As ObjectBrief)
+        Inherits Service
+
+        Public Function [Get](ByVal ObjectId As Integer) As T
+            Return Store.Library.Copy(CType(Library.Find(ObjectId), T))
+        End Function
+    End Class
+
     ''' <summary>A plain stand-in of the sign-in service: the users are listed in the library file.</summary>
     Public Class Authentication
         Inherits Service
@@ -132,11 +141,7 @@ Namespace AuthorIT.API.Services
     End Class
 
     Public Class Topic
-        Inherits Service
-
-        Public Function [Get](ByVal ObjectId As Integer) As Dto.Topic
-            Return Store.Library.Copy(CType(Library.Find(ObjectId), Dto.Topic))
-        End Function
+        Inherits ObjectService(Of Dto.Topic)
 
         Public Sub Update(ByVal Item As Dto.Topic)
             Library.Put(Item)
@@ -156,11 +161,7 @@ Namespace AuthorIT.API.Services
     End Class
 
     Public Class Book
-        Inherits Service
-
-        Public Function [Get](ByVal ObjectId As Integer) As Dto.Book
-            Return Store.Library.Copy(CType(Library.Find(ObjectId), Dto.Book))
-        End Function
+        Inherits ObjectService(Of Dto.Book)
 
         Public Sub Update(ByVal Item As Dto.Book)
             Library.Put(Item)
@@ -168,11 +169,7 @@ Namespace AuthorIT.API.Services
     End Class
 
     Public Class Hyperlink
-        Inherits Service
-
-        Public Function [Get](ByVal ObjectId As Integer) As Dto.Hyperlink
-            Return Store.Library.Copy(CType(Library.Find(ObjectId), Dto.Hyperlink))
-        End Function
+        Inherits ObjectService(Of Dto.Hyperlink)
 
         Public Sub Update(ByVal Item As Dto.Hyperlink)
             Library.Put(Item)
@@ -180,11 +177,7 @@ Namespace AuthorIT.API.Services
     End Class
 
     Public Class File
-        Inherits Service
-
-        Public Function [Get](ByVal ObjectId As Integer) As Dto.File
-            Return Store.Library.Copy(CType(Library.Find(ObjectId), Dto.File))
-        End Function
+        Inherits ObjectService(Of Dto.File)
     End Class
 
     Public Class Variable

@@ -40,16 +40,14 @@ End Class
 
 ''' <summary>
 ''' Plays the host and the user: constructs the plug-in with a proxy, calls a registered command as the
-''' host does and, while it runs, fills its dialog, clicks Go, answers the message boxes (Yes or OK unless
-''' Choose says otherwise) and types Confirm into the input box.
+''' host does and, while it runs, fills its dialog, clicks Go, answers the message boxes (Yes, or OK where
+''' there is no Yes) and types CONFIRM into the input box.
 ''' </summary>
 Friend Class HostSession
     Public ReadOnly Proxy As New AitApplicationProxy
     Public ReadOnly Plugin As aitextrapi_maintenance.aitextrapi_maintenance
     Public ReadOnly Library As TestLibrary
     Public ReadOnly Messages As New List(Of String)
-    Public Choose As Func(Of String, String) = Function(Message) Nothing
-    Public Confirm As String = "CONFIRM"
     Public Password As String = "secret"
     Private ReadOnly Handled As New HashSet(Of Form)
     Private Fields As Object()
@@ -80,11 +78,6 @@ Friend Class HostSession
         End Try
     End Sub
 
-    ''' <summary>The lines that this run wrote to the plug-in's log.</summary>
-    Public Function Log() As String()
-        Return IO.File.ReadAllLines(aitextrapi_maintenance.Logs.FullLogFileName(aitextrapi_maintenance.Logs.strLogFileName))
-    End Function
-
     Private Sub Drive(ByVal sender As Object, ByVal e As EventArgs)
         For Each Window In Application.OpenForms.Cast(Of Form)().ToList()
             If Window.Visible AndAlso Not TypeOf Window Is aitextrapi_maintenance.frmProgress AndAlso Handled.Add(Window) Then
@@ -99,11 +92,11 @@ Friend Class HostSession
         If MessageText IsNot Nothing Then
             Messages.Add(CStr(MessageText.GetValue(Window)))
             Dim Buttons = Window.Controls.OfType(Of Button)()
-            Dim Choice = If(Choose(Messages.Last()), If(Buttons.Any(Function(b) b.Text = "Yes"), "Yes", "OK"))
+            Dim Choice = If(Buttons.Any(Function(b) b.Text = "Yes"), "Yes", "OK")
             Buttons.Single(Function(b) b.Text = Choice).PerformClick()
         ElseIf Window.GetType() Is GetType(Form) Then
             ' VB's input box
-            Window.Controls.OfType(Of TextBox)().Single().Text = Confirm
+            Window.Controls.OfType(Of TextBox)().Single().Text = "CONFIRM"
             Window.Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
         Else
             For i = 0 To Fields.Length - 2 Step 2

@@ -2201,8 +2201,6 @@ Public Class aitextrapi_maintenance
                     For Each FindTerm As String In FindAndReplaceTerms.Keys
                         Logs.WriteLogDebug(1, "Finding and Replacing:" & FindTerm & " => " & FindAndReplaceTerms(FindTerm))
 
-                        URLsUpdated = 0
-
                         Dim CurrentHyperlinkUsage = (From hlink In HyperlinkUsage Where hlink.URL = FindTerm)
 
                         For Each hlink As WebTargetUse In CurrentHyperlinkUsage
@@ -2445,6 +2443,8 @@ Public Class aitextrapi_maintenance
                 Logs.WriteLogDebug(2, "Not loading objects again.")
                 Exit Sub
             End If
+            ' Answering Yes clears the caller's flag, so that the caller loads its data again.
+            EntireLibraryDataLoaded = False
         End If
 
 

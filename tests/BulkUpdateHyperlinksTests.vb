@@ -55,4 +55,23 @@ Public Class BulkUpdateHyperlinksTests
         Assert.Equal({"http://www.example.com/old/index.html"}, Urls(Library, 300))
     End Sub
 
+    <Fact>
+    Public Sub YesToTheRefreshPromptLoadsTheEntireLibraryAgain()
+        Dim Library As New TestLibrary(Objects)
+        Dim Session As New HostSession(Library)
+        Session.Run("Bulk Update Hyperlinks", {}, "rdoProcessEntireLibrary", True, "chkExactMatch", False, "chkUseRegEx", False,
+                    "txtFindText", "old", "txtReplaceText", "new", "txtSaveToFile", Library.File("first.csv"), "chkUpdateTopics", False)
+        ' Another user changes hyperlink 300 between the runs.
+        Dim Changed = XElement.Load(Library.FileName)
+        Changed.<Objects>.<Hyperlink>.First().<WebTargets>.<WebTarget>.Single().@Url = "http://www.example.com/changed.html"
+        Changed.Save(Library.FileName)
+
+        Session.Run("Bulk Update Hyperlinks", {}, "rdoProcessEntireLibrary", True, "chkExactMatch", False, "chkUseRegEx", False,
+                    "txtFindText", "changed", "txtReplaceText", "renamed", "txtSaveToFile", Library.File("second.csv"), "chkUpdateTopics", True)
+
+        Assert.Contains(Session.Messages, Function(m) m.StartsWith("The object data has been cached"))
+        Assert.Equal("""300"",""Site"",""http://www.example.com/changed.html"",""http://www.example.com/renamed.html""", Library.Lines("second.csv").Last())
+        Assert.Equal({"http://www.example.com/renamed.html"}, Urls(Library, 300))
+    End Sub
+
 End Class

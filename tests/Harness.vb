@@ -79,12 +79,12 @@ Friend Class HostSession
     End Sub
 
     Private Sub Drive(ByVal sender As Object, ByVal e As EventArgs)
-        For Each Window In Application.OpenForms.Cast(Of Form)().ToList()
-            If Window.Visible AndAlso Not TypeOf Window Is aitextrapi_maintenance.frmProgress AndAlso Handled.Add(Window) Then
-                ' Answered after the tick, so that the timer goes on for the windows that this one opens.
-                Window.BeginInvoke(New Action(Of Form)(AddressOf Answer), Window)
-            End If
-        Next
+        ' Only the window opened last: a dialog whose Load shows a message box waits until it is answered.
+        Dim Window = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso Not TypeOf f Is aitextrapi_maintenance.frmProgress)
+        If Window IsNot Nothing AndAlso Handled.Add(Window) Then
+            ' Answered after the tick, so that the timer goes on for the windows that this one opens.
+            Window.BeginInvoke(New Action(Of Form)(AddressOf Answer), Window)
+        End If
     End Sub
 
     Private Sub Answer(ByVal Window As Form)

@@ -17,6 +17,12 @@ Public Class HostForm
     Private ReadOnly ContextMenu As New ContextMenuStrip
 
     Public Shared Sub Main(ByVal Args As String())
+        ' As a Windows Forms host on .NET does by default: an exception that an event handler does not
+        ' catch is shown in the exception dialog, and after Ignore the user goes on.
+        AddHandler Application.ThreadException,
+            Sub(sender, e)
+                If New ThreadExceptionDialog(e.Exception).ShowDialog() = DialogResult.Abort Then Application.Exit()
+            End Sub
         Application.Run(New HostForm(Args(0), If(Args.Length > 1, Args(1), ""), If(Args.Length > 2, Args(2), "")))
     End Sub
 

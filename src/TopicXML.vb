@@ -64,11 +64,11 @@ Module TopicXML
             Logs.WriteLogDebug(3, "Find Text: " & FindText)
             Dim findNode As String
             If MatchCase Then
-                findNode = "/Text//p[contains(., '" & FindText & "')]"
+                findNode = "/Text//p[contains(., " & XPathLiteral(FindText) & ")]"
             Else
                 ' translate folds only A to Z, so the case-insensitive match ignores case for
                 ' ASCII letters only.
-                findNode = "/Text//p[contains(translate(., 'ABCDEFGHIJKLMNOPQRSTUVWXYZ', 'abcdefghijklmnopqrstuvwxyz'), '" & LCase(FindText) & "')]"
+                findNode = "/Text//p[contains(translate(., 'ABCDEFGHIJKLMNOPQRSTUVWXYZ', 'abcdefghijklmnopqrstuvwxyz'), " & XPathLiteral(LCase(FindText)) & ")]"
             End If
             ' Only p elements under a root named Text are found. The test uses the full string
             ' value, including text inside nested elements.
@@ -95,15 +95,17 @@ Module TopicXML
                     Dim ReplacementOuterXML As String = ""
                     Logs.WriteLogDebug(3, "----")
                     ' Each child is reduced to its InnerText. Only that text and, for cs, its id
-                    ' are passed on, so other markup inside a segment is not carried over.
+                    ' are passed on, so other markup inside a segment is not carried over. The
+                    ' text and the find text are HTML-encoded alike, as ReplaceText is, so that the
+                    ' rebuilt paragraph parses.
                     For Each ThisParaNodeTextSegment As Xml.XmlNode In ThisParaNode.ChildNodes
                         Logs.WriteLogDebug(3, "ThisParaNodeTextSegment.InnerText: " & ThisParaNodeTextSegment.InnerText)
                         Logs.WriteLogDebug(3, "Name: " & ThisParaNodeTextSegment.Name)
                         If ThisParaNodeTextSegment.Name = "cs" Then
                             ' A cs segment must have a numeric id attribute, or CInt throws.
-                            ReplacementOuterXML &= RegExFunctions.RegExpFindReplace(ThisParaNodeTextSegment.InnerText, InsertContextAs, InsertPosition, CInt(ThisParaNodeTextSegment.Attributes("id").Value), FindText, ReplaceText, MatchCase, MatchWholeWord)
+                            ReplacementOuterXML &= RegExFunctions.RegExpFindReplace(WebUtility.HtmlEncode(ThisParaNodeTextSegment.InnerText), InsertContextAs, InsertPosition, CInt(ThisParaNodeTextSegment.Attributes("id").Value), WebUtility.HtmlEncode(FindText), ReplaceText, MatchCase, MatchWholeWord)
                         Else
-                            ReplacementOuterXML &= RegExFunctions.RegExpFindReplace(ThisParaNodeTextSegment.InnerText, InsertContextAs, InsertPosition, 0, FindText, ReplaceText, MatchCase, MatchWholeWord)
+                            ReplacementOuterXML &= RegExFunctions.RegExpFindReplace(WebUtility.HtmlEncode(ThisParaNodeTextSegment.InnerText), InsertContextAs, InsertPosition, 0, WebUtility.HtmlEncode(FindText), ReplaceText, MatchCase, MatchWholeWord)
                         End If
                     Next
                     ' The rebuilt paragraph keeps only its id attribute. Any other attribute on
@@ -115,7 +117,7 @@ Module TopicXML
                     ' The parsed document has a single root p, so this loop runs once.
                     For Each ThisReplacementXMLNode As Xml.XmlNode In ReplacementXMLDoc.ChildNodes
                         Logs.WriteLogDebug(3, "   ThisReplacementXMLNode.OuterXml: " & ThisReplacementXMLNode.OuterXml)
-                        Dim NewP As Xml.XmlElement = XMLdoc.CreateElement("element", "p", "")
+                        Dim NewP As Xml.XmlElement = XMLdoc.CreateElement("p")
                         NewP.SetAttribute("id", ThisReplacementXMLNode.Attributes("id").Value)
                         NewP.InnerXml = ThisReplacementXMLNode.InnerXml
                         ' The new paragraph is inserted after the old one before the old one is
@@ -138,6 +140,15 @@ Module TopicXML
         XMLdoc = Nothing
         nsmgr = Nothing
     End Sub
+
+    ''' <summary>
+    ''' The text as an XPath string literal. XPath has no escape, so an apostrophe is joined in
+    ''' with concat.
+    ''' </summary>
+    Private Function XPathLiteral(ByVal Text As String) As String
+        If Not Text.Contains("'") Then Return "'" & Text & "'"
+        Return "concat('" & Text.Replace("'", "', ""'"", '") & "')"
+    End Function
 
     ''' <summary>
     ''' Always replaces EmbeddedTopics with a new list: empty when there is no tref, and in document
@@ -184,7 +195,7 @@ Module TopicXML
         ParaNodes = XMLdoc.SelectNodes(AllTopicsChildNode, nsmgr)
         If ParaNodes.Count > 0 Then
             ParaNode = ParaNodes.Item(0)
-            If ParaNode.FirstChild.Name = "href" Then
+            If ParaNode.FirstChild IsNot Nothing AndAlso ParaNode.FirstChild.Name = "href" Then
                 ParaNode.FirstChild.InnerText = NewText
             Else
                 ParaNode.InnerText = NewText

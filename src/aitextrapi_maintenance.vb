@@ -267,8 +267,9 @@ Public Class aitextrapi_maintenance
     Function CloseCSVFileName() As Boolean
 
         ' Closing flushes the buffered rows to disk. The trial-limit exits call this before Exit
-        ' Sub so the rows already built are kept.
-        OutputFile.Close()
+        ' Sub so the rows already built are kept, and each job's error handler calls it too, when
+        ' no report may have been opened yet.
+        If OutputFile IsNot Nothing Then OutputFile.Close()
 
     End Function
 
@@ -623,8 +624,8 @@ Public Class aitextrapi_maintenance
                         End If
 
                         Try
-                            ' A failure here is logged and skips the topic text step for this
-                            ' object, and the loop goes on with the next object.
+                            ' A failure here is logged, skips the topic text step for this object
+                            ' and is reported as not updated; the loop goes on with the next object.
                             If TopicUpdated And frmSyncHeadings.DoUpdate Then
                                 topicService.Update(CurrentTopic)
                             End If
@@ -653,6 +654,7 @@ Public Class aitextrapi_maintenance
                             UpdateUI(CurrentTopic.ObjectId, RefreshType.Updated)
                         Catch ex As Exception
                             Logs.WriteLogDebug(1, "ERROR: Could not save topic: " & ObjectID & "; " & ex.Message)
+                            TopicUpdated = False
                         End Try
 
                         AppendCSV(TopicUpdated)
@@ -726,6 +728,7 @@ Public Class aitextrapi_maintenance
                                 End If
                             Catch ex As Exception
                                 Logs.WriteLogDebug(1, "ERROR: Could not save book: " & ObjectID & "; " & ex.Message)
+                                TopicUpdated = False
                             End Try
 
                             AppendCSV(TopicUpdated)
@@ -754,6 +757,7 @@ Public Class aitextrapi_maintenance
 
         Catch ex As Exception
             Logs.WriteLogDebug(1, "ERROR: In TopicReport: " & ex.Message)
+            CloseCSVFileName()
             Dim message As String = "Plugin error: " & ex.Message
             MsgBox(message, MsgBoxStyle.Exclamation, APP_NAME)
         Finally
@@ -992,6 +996,7 @@ Public Class aitextrapi_maintenance
 
         Catch ex As Exception
             Logs.WriteLogDebugWithException(1, "ERROR: In MarkUnusedObjects: " & ex.Message, ex)
+            CloseCSVFileName()
             Dim message As String = "Plugin error: " & ex.Message
             MsgBox(message, MsgBoxStyle.Exclamation, APP_NAME)
         Finally
@@ -1265,6 +1270,7 @@ Public Class aitextrapi_maintenance
 
         Catch ex As Exception
             Logs.WriteLogDebug(1, "ERROR: In TopicReport: " & ex.Message)
+            CloseCSVFileName()
             Dim message As String = "Plugin error: " & ex.Message
             MsgBox(message, MsgBoxStyle.Exclamation, APP_NAME)
         Finally
@@ -1413,6 +1419,7 @@ Public Class aitextrapi_maintenance
 
         Catch ex As Exception
             Logs.WriteLogDebug(1, "ERROR: In TopicReport: " & ex.Message)
+            CloseCSVFileName()
             Dim message As String = "Plugin error: " & ex.Message
             MsgBox(message, MsgBoxStyle.Exclamation, APP_NAME)
         Finally
@@ -1603,6 +1610,7 @@ Public Class aitextrapi_maintenance
 
         Catch ex As Exception
             Logs.WriteLogDebug(1, "ERROR: In TopicReport: " & ex.Message)
+            CloseCSVFileName()
             Logs.WriteLogDebug(1, ex.StackTrace)
             Dim message As String = "Plugin error: " & ex.Message
             MsgBox(message, MsgBoxStyle.Exclamation, APP_NAME)
@@ -1834,9 +1842,10 @@ Public Class aitextrapi_maintenance
                 'Finding the list of topic objects
                 TopicObjectDataLoaded = False
                 ' The flag is cleared just before this call, so the Entire Library prompt never
-                ' appears for topics and the list is always loaded fresh. The find text is passed
-                ' on and narrows folder and library searches by description.
-                GetObjectsToProcess(ProcessObjects, TopicObjectDataLoaded, Dto.ObjectType.Topic, e.SelectedObjectIDs, ProcessObjectFromFileName, e.CurrentFolderId, frmBulkInsertContent.txtFindText.Text, objectService, foundObjects)
+                ' appears for topics and the list is always loaded fresh. The find text of a
+                ' find-based position is passed on and narrows folder and library searches by
+                ' description.
+                GetObjectsToProcess(ProcessObjects, TopicObjectDataLoaded, Dto.ObjectType.Topic, e.SelectedObjectIDs, ProcessObjectFromFileName, e.CurrentFolderId, FindText, objectService, foundObjects)
 
                 Dim IntervalToLog As Integer = 1000
 
@@ -1926,6 +1935,7 @@ Public Class aitextrapi_maintenance
 
         Catch ex As Exception
             Logs.WriteLogDebug(1, "ERROR: In BulkInsertContent: " & ex.Message)
+            CloseCSVFileName()
             Dim message As String = "Plugin error: " & ex.Message
             MsgBox(message, MsgBoxStyle.Exclamation, APP_NAME)
         Finally
@@ -2330,6 +2340,7 @@ Public Class aitextrapi_maintenance
 
         Catch ex As Exception
             Logs.WriteLogDebug(1, "ERROR: In BulkUpdateHyperlinks: " & ex.Message)
+            CloseCSVFileName()
             Dim message As String = "Plugin error: " & ex.Message
             MsgBox(message, MsgBoxStyle.Exclamation, APP_NAME)
         Finally
@@ -2569,33 +2580,34 @@ Public Class aitextrapi_maintenance
 
             Logs.WriteLogDebug(1, "Reading find and replace terms from file: " & FromFileName)
             Try
-                Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(FromFileName)
-                MyReader.TextFieldType = FieldType.Delimited
-                ' Quoted fields are supported, so a term containing a comma must be quoted, for
-                ' example "a,b",c.
-                MyReader.Delimiters = New String() {","}
-                Dim currentRow As String()
+                Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(FromFileName)
+                    MyReader.TextFieldType = FieldType.Delimited
+                    ' Quoted fields are supported, so a term containing a comma must be quoted, for
+                    ' example "a,b",c.
+                    MyReader.Delimiters = New String() {","}
+                    Dim currentRow As String()
 
-                'Loop over each row in the file 
-                While Not MyReader.EndOfData
-                    Try
-                        currentRow = MyReader.ReadFields()
+                    'Loop over each row in the file 
+                    While Not MyReader.EndOfData
+                        Try
+                            currentRow = MyReader.ReadFields()
 
-                        ' Lines with fewer or more than two fields are logged and skipped.
-                        If currentRow.Count <> 2 Then
-                            Logs.WriteLogDebug(1, "ERROR: Line does not contain a term and replacement: " & currentRow.ToString)
-                        Else
-                            Logs.WriteLogDebug(1, "Adding Find: " & currentRow(0) & "; Replace: " & currentRow(1))
-                            ' A repeated find term makes Dictionary.Add throw ArgumentException.
-                            ' Only the outer Catch handles that, so reading stops at that line and
-                            ' the pairs read before it are kept.
-                            FindAndReplaceTerms.Add(currentRow(0), currentRow(1))
-                        End If
-                    Catch ex As MalformedLineException
-                        ' A malformed line is skipped, and reading continues with the next one.
-                        Logs.WriteLogDebug(1, "ERROR: Unexpected error when reading from file: " & FromFileName & vbNewLine & ex.Message)
-                    End Try
-                End While
+                            ' Lines with fewer or more than two fields are logged and skipped.
+                            If currentRow.Count <> 2 Then
+                                Logs.WriteLogDebug(1, "ERROR: Line does not contain a term and replacement: " & currentRow.ToString)
+                            Else
+                                Logs.WriteLogDebug(1, "Adding Find: " & currentRow(0) & "; Replace: " & currentRow(1))
+                                ' A repeated find term makes Dictionary.Add throw ArgumentException.
+                                ' Only the outer Catch handles that, so reading stops at that line and
+                                ' the pairs read before it are kept.
+                                FindAndReplaceTerms.Add(currentRow(0), currentRow(1))
+                            End If
+                        Catch ex As MalformedLineException
+                            ' A malformed line is skipped, and reading continues with the next one.
+                            Logs.WriteLogDebug(1, "ERROR: Unexpected error when reading from file: " & FromFileName & vbNewLine & ex.Message)
+                        End Try
+                    End While
+                End Using
             Catch ex As Exception
                 Logs.WriteLogDebug(1, "ERROR: Unexpected error when reading from file: " & FromFileName & vbNewLine & ex.Message)
             End Try

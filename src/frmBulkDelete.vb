@@ -7,7 +7,7 @@ Public Class frmBulkDelete
     ''' </summary>
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         If ValidateForm() Then
-            If MsgBox(ConfirmMessage & System.Environment.NewLine & System.Environment.NewLine & "You cannot undo this action.", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, APP_NAME) = MsgBoxResult.No Then
+            If MsgBox(ConfirmMessage & System.Environment.NewLine & System.Environment.NewLine & "You cannot undo this action.", MsgBoxStyle.YesNo + MsgBoxStyle.Question, APP_NAME) = MsgBoxResult.No Then
                 Me.DialogResult = Windows.Forms.DialogResult.None
             Else
                 ProgressForm.btnClose.Enabled = False

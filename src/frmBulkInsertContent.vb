@@ -61,17 +61,18 @@ Public Class frmBulkInsertContent
                 rdoProcessEntireLibrary.Checked = True
         End Select
 
+        ' Limited mode hides the find-based positions, so it restores none of them.
         Select Case My.Settings.DefProcessToipcsPositionToInsert
             Case "BeforeFirstPara"
                 rdoPositionToInsert_BeforeFirstPara.Checked = True
             Case "AfterLastPara"
                 rdoPositionToInsert_AfterLastPara.Checked = True
             Case "FindAndInsertAfter"
-                rdoPositionToInsert_FindAndInsertAfter.Checked = True
+                rdoPositionToInsert_FindAndInsertAfter.Checked = Not LimitedMode
             Case "FindAndInsertBefore"
-                rdoPositionToInsert_FindAndInsertBefore.Checked = True
+                rdoPositionToInsert_FindAndInsertBefore.Checked = Not LimitedMode
             Case "FindAndReplace"
-                rdoPositionToInsert_FindAndReplace.Checked = True
+                rdoPositionToInsert_FindAndReplace.Checked = Not LimitedMode
         End Select
 
         If My.Settings.DefProcessTopicsContentToInsertText Then
@@ -115,7 +116,7 @@ Public Class frmBulkInsertContent
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         dlgSave.FileName = txtSaveToFile.Text
-        dlgSave.InitialDirectory = Dir(txtSaveToFile.Text)
+        dlgSave.InitialDirectory = If(txtSaveToFile.Text = "", "", My.Computer.FileSystem.GetParentPath(txtSaveToFile.Text))
         dlgSave.ShowDialog()
     End Sub
 
@@ -290,7 +291,7 @@ Public Class frmBulkInsertContent
                 ElseIf My.Computer.FileSystem.FileExists(txtSaveToFile.Text) = True Then
                     ' With a Yes/No box, only No blocks the run, so Yes overwrites the existing
                     ' report.
-                    If MsgBox("Report file already exists. Overwrite?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, APP_NAME) <> MsgBoxResult.No Then
+                    If MsgBox("Report file already exists. Overwrite?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, APP_NAME) <> MsgBoxResult.No Then
                         [Continue] = True
                     End If
                 Else
@@ -327,7 +328,7 @@ Public Class frmBulkInsertContent
             rdoProcessEntireLibrary.Enabled = False
 
         Else
-            rdoProcessEntireLibrary.Enabled = True
+            rdoProcessEntireLibrary.Enabled = Not LimitedMode
         End If
 
 

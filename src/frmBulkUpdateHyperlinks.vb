@@ -14,7 +14,7 @@ Public Class frmBulkUpdateHyperlinks
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         dlgSave.FileName = txtSaveToFile.Text
-        dlgSave.InitialDirectory = Dir(txtSaveToFile.Text)
+        dlgSave.InitialDirectory = If(txtSaveToFile.Text = "", "", My.Computer.FileSystem.GetParentPath(txtSaveToFile.Text))
         dlgSave.ShowDialog()
     End Sub
 
@@ -159,7 +159,7 @@ Public Class frmBulkUpdateHyperlinks
                 Exit Function
             Else 'check if file already exists
                 If My.Computer.FileSystem.FileExists(txtSaveToFile.Text) Then
-                    If MsgBox("Report file already exists. Overwrite?", MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.Question, APP_NAME) = MsgBoxResult.No Then
+                    If MsgBox("Report file already exists. Overwrite?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, APP_NAME) = MsgBoxResult.No Then
                         Exit Function
                     End If
                 End If

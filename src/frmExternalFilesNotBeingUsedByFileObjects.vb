@@ -67,7 +67,7 @@ Public Class frmExternalFilesNotBeingUsedByFileObjects
       'does report file already exist (MAY OVERWRITE)?
     ElseIf My.Computer.FileSystem.FileExists(txtSaveToFile.Text) AndAlso _
     MsgBox("Report file already exists. Overwrite?", _
-        MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.Critical, _
+        MsgBoxStyle.YesNo Or MsgBoxStyle.Question, _
       APP_NAME) = MsgBoxResult.No Then
 
     Else

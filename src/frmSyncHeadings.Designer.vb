@@ -312,7 +312,7 @@ Partial Class frmSyncHeadings
         Me.txtRegExFind.Name = "txtRegExFind"
         Me.txtRegExFind.Size = New System.Drawing.Size(492, 20)
         Me.txtRegExFind.TabIndex = 3
-        Me.txtRegExFind.Text = "(.*)\{TAS\)"
+        Me.txtRegExFind.Text = "(.*)\(TAS\)"
         '
         'txtRegExReplace
         '

@@ -122,7 +122,7 @@ Public Class frmSyncHeadings
             MsgBox("Report file name is invalid.", vbExclamation, APP_NAME)
         ElseIf My.Computer.FileSystem.FileExists(txtSaveToFile.Text) = False Then
             ValidateForm = True
-        ElseIf MsgBox("Report file already exists. Overwrite?", vbCritical + vbYesNo + vbQuestion, APP_NAME) <> vbNo Then
+        ElseIf MsgBox("Report file already exists. Overwrite?", vbYesNo + vbQuestion, APP_NAME) <> vbNo Then
             ValidateForm = True
         End If
 

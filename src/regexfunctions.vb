@@ -34,7 +34,8 @@ Module RegExFunctions
             'if user selects to insert returned text before found value
             strReplaceWith = strReplaceWith & "$1"
         ElseIf InsertPosition = TopicXML.TopicInsertPosition.FindAndInsertAfter Then
-            strReplaceWith = "$1" & strReplaceWith
+            ' ${1}, as "$1" followed by a digit would name another group.
+            strReplaceWith = "${1}" & strReplaceWith
         End If
 
         ' With EmbedTopic and a character style, the current cs is closed before the inserted
@@ -63,8 +64,8 @@ Module RegExFunctions
             RegExpFindReplace = Regex.Replace(OutterXML, strRegExFind, strReplaceWith, RegexOptions.IgnoreCase)
         End If
 
-        If CharStyleID > 0 And InsertContextAs = TopicXML.ContentToInsert.EmbedTopic Then
-            'if user selects to embed topic with character style
+        ' A cs segment is wrapped again whatever the content, so that its text keeps the style.
+        If CharStyleID > 0 Then
             RegExpFindReplace = "<cs id=""" & CharStyleID & """>" & RegExpFindReplace & "</cs>"
         End If
 

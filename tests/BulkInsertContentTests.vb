@@ -8,8 +8,8 @@ Public Class BulkInsertContentTests
         <Objects>
             <Style ObjectId="10" Description="Body Text" StyleType="Para"/>
             <Style ObjectId="12" Description="Strong" StyleType="Char"/>
-            <Topic ObjectId="100" Description="First"><Text><p id="10">One</p></Text></Topic>
-            <Topic ObjectId="101" Description="Second"><Text><p id="10">Two</p><p id="10">More</p></Text></Topic>
+            <Topic ObjectId="100" Description="First" FolderId="1"><Text><p id="10">One</p></Text></Topic>
+            <Topic ObjectId="101" Description="Second" FolderId="1"><Text><p id="10">Two</p><p id="10">More</p></Text></Topic>
             <Book ObjectId="200" Description="Guide"/>
         </Objects>
 
@@ -53,6 +53,33 @@ Public Class BulkInsertContentTests
             Assert.Equal(c.Item5, Text)
             Assert.True(Updated)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub InsertsAtTheFoundTextAndKeepsTheRestOfTheParagraph()
+        Dim Text = "<Text><p id=""10"">It's <cs id=""12"">one</cs> &amp; two</p><p id=""10"">Other</p></Text>"
+        Dim Updated As Boolean
+        TopicXML.InsertContextIntoTopicText(Text, TopicInsertPosition.FindAndInsertAfter, ContentToInsert.Text, "IT'S", False, False, "5 more", 0, Updated)
+        Assert.Equal("<Text><p id=""10"">It's5 more <cs id=""12"">one</cs> &amp; two</p><p id=""10"">Other</p></Text>", Text)
+    End Sub
+
+    <Fact>
+    Public Sub LimitedModeRestoresNoFindPositionAndTheHiddenFindTextNarrowsNothing()
+        Dim Library As New TestLibrary(Objects)
+        Dim Session As New HostSession(Library)
+        aitextrapi_maintenance.My.Settings.DefProcessToipcsPositionToInsert = "FindAndInsertAfter"
+        aitextrapi_maintenance.My.Settings.DefProcessToipcsFindText = "One"
+        Using Dialog As New frmBulkInsertContent With {.FormParaStyles = New Dictionary(Of Integer, String) From {{10, "Body Text"}}}
+            Dialog.Show()
+            Assert.False(Dialog.rdoPositionToInsert_FindAndInsertAfter.Checked)
+            Assert.False(Dialog.rdoProcessEntireLibrary.Enabled)
+        End Using
+
+        Session.Run("Bulk Insert Content...", {}, "rdoProcessCurrentFolder", True, "rdoContentToInsert_Text", True, "txtContentToInsert_Text", "Added",
+                    "rdoPositionToInsert_AfterLastPara", True, "cmbNewParaStyle", 10, "txtSaveToFile", Library.File("folder.csv"), "chkUpdateTopics", True)
+
+        Assert.Equal("<Text><p id=""10"">One</p><p id=""10"">Added</p></Text>", Library.Item(100).<Text>.Single().ToString(SaveOptions.DisableFormatting))
+        Assert.Equal(3, Library.Item(101).<Text>.<p>.Count())
     End Sub
 
     <Fact>

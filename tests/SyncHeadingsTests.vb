@@ -31,6 +31,17 @@ Public Class SyncHeadingsTests
     End Sub
 
     <Fact>
+    Public Sub SyncsToAnEmptyFirstParagraph()
+        Dim Library As New TestLibrary(<Objects><Topic ObjectId="100" Description="Topic" PrintHeading="Alpha"><Text><p id="10"/><p id="10">Text</p></Text></Topic></Objects>)
+        Dim Session As New HostSession(Library)
+
+        Session.Run("Sync Headings...", {100}, Fields.Concat({"chkToDesc", False, "chkToWeb", False, "chkToTopicText", True,
+                    "txtSaveToFile", Library.File("text.csv"), "chkUpdateTopics", True}).ToArray())
+
+        Assert.Equal("<Text><p id=""10"">Alpha</p><p id=""10"">Text</p></Text>", Library.Item(100).<Text>.Single().ToString(SaveOptions.DisableFormatting))
+    End Sub
+
+    <Fact>
     Public Sub NewHeadingAppliesTheRegularExpressionOnlyWhenAskedAndAddsPrefixAndSuffix()
         Assert.Equal("[Chapter 1: Intro]", RegExFunctions.GetNewHeading(True, "1. Intro ", "^(\d+)\. ", "Chapter $1: ", "[", "]"))
         Assert.Equal("[1. Intro ]", RegExFunctions.GetNewHeading(False, "1. Intro ", "^(\d+)\. ", "Chapter $1: ", "[", "]"))

@@ -86,6 +86,7 @@ Module TopicXML
                 ReplaceText = WebUtility.HtmlEncode(ReplaceValue)
             End If
             Logs.WriteLogDebug(3, "Replace String: " & ReplaceText)
+            Dim FindTextEncoded As String = WebUtility.HtmlEncode(FindText)
 
             'perform insert/replace
             If paras.Count > 0 Then
@@ -103,9 +104,9 @@ Module TopicXML
                         Logs.WriteLogDebug(3, "Name: " & ThisParaNodeTextSegment.Name)
                         If ThisParaNodeTextSegment.Name = "cs" Then
                             ' A cs segment must have a numeric id attribute, or CInt throws.
-                            ReplacementOuterXML &= RegExFunctions.RegExpFindReplace(WebUtility.HtmlEncode(ThisParaNodeTextSegment.InnerText), InsertContextAs, InsertPosition, CInt(ThisParaNodeTextSegment.Attributes("id").Value), WebUtility.HtmlEncode(FindText), ReplaceText, MatchCase, MatchWholeWord)
+                            ReplacementOuterXML &= RegExFunctions.RegExpFindReplace(WebUtility.HtmlEncode(ThisParaNodeTextSegment.InnerText), InsertContextAs, InsertPosition, CInt(ThisParaNodeTextSegment.Attributes("id").Value), FindTextEncoded, ReplaceText, MatchCase, MatchWholeWord)
                         Else
-                            ReplacementOuterXML &= RegExFunctions.RegExpFindReplace(WebUtility.HtmlEncode(ThisParaNodeTextSegment.InnerText), InsertContextAs, InsertPosition, 0, WebUtility.HtmlEncode(FindText), ReplaceText, MatchCase, MatchWholeWord)
+                            ReplacementOuterXML &= RegExFunctions.RegExpFindReplace(WebUtility.HtmlEncode(ThisParaNodeTextSegment.InnerText), InsertContextAs, InsertPosition, 0, FindTextEncoded, ReplaceText, MatchCase, MatchWholeWord)
                         End If
                     Next
                     ' The rebuilt paragraph keeps only its id attribute. Any other attribute on

@@ -380,7 +380,6 @@ Public Class aitextrapi_maintenance
 
             Dim libraryService As Services.Library = appContext.GetServiceInstance(Of Services.Library)()
             Dim objectService As Services.ObjectCommon = appContext.GetServiceInstance(Of Services.ObjectCommon)()
-            Dim hyperlinkService As Services.Hyperlink = appContext.GetServiceInstance(Of Services.Hyperlink)()
 
             ' Setup and show progress form
             ProgressForm = New frmProgress
@@ -426,8 +425,6 @@ Public Class aitextrapi_maintenance
                 Exit Sub
             End If
 
-            'Can't retrieve find files in current folder.
-            Dim fileService As Services.File = appContext.GetServiceInstance(Of Services.File)()
             Dim topicService As Services.Topic = appContext.GetServiceInstance(Of Services.Topic)()
             Dim bookService As Services.Book = appContext.GetServiceInstance(Of Services.Book)()
 
@@ -554,8 +551,7 @@ Public Class aitextrapi_maintenance
 
                     ' Process and update
                     If ThisObject.ObjectType = Dto.ObjectType.Topic Then
-                        Dim CurrentTopic As New Topic
-                        CurrentTopic = topicService.Get(ThisObject.ObjectId)
+                        Dim CurrentTopic As Topic = topicService.Get(ThisObject.ObjectId)
 
                         Dim HeadingFrom As String
                         'Figure out which heading to read from
@@ -666,8 +662,7 @@ Public Class aitextrapi_maintenance
                         If SyncFrom = "TopicFirstPara" Then
                             Logs.WriteLogDebug(1, "Cannot sync from first topic paragraph for a book.")
                         Else
-                            Dim CurrentBook As New Book
-                            CurrentBook = bookService.Get(ThisObject.ObjectId)
+                            Dim CurrentBook As Book = bookService.Get(ThisObject.ObjectId)
 
                             Dim HeadingFrom As String
                             'Figure out which heading to read from
@@ -903,7 +898,6 @@ Public Class aitextrapi_maintenance
                     Dim UsedInBook As Boolean = False
                     Dim UsedBy As String = ""
 
-                    Dim ParentUsedBy As String = ""
                     Dim ParentObjectID As String = ""
                     Dim WebTargets As String = ""
 
@@ -934,7 +928,6 @@ Public Class aitextrapi_maintenance
                     End If
 
                     If ThisObject.ObjectType = Dto.ObjectType.Hyperlink Then
-                        Dim Hyperlink As Hyperlink = hyperlinkService.Get(ThisObject.ObjectId)
                         WebTargets = WebTargetsToString(hyperlinkService, ThisObject.ObjectId)
                     End If
 
@@ -1015,7 +1008,7 @@ Public Class aitextrapi_maintenance
     Private Function ObjectIsUsed(ByVal objectService As Services.ObjectCommon, ByVal item As ObjectBrief, ByRef UsedBy As String) As Boolean
         ' Starts True and turns False as soon as one referencing object is found.
         Dim result As Boolean = True
-        Dim relatedObjs As New List(Of ObjectBrief)
+        Dim relatedObjs As List(Of ObjectBrief)
 
         'Check object references
 
@@ -1113,7 +1106,6 @@ Public Class aitextrapi_maintenance
 
             Dim libraryService As Services.Library = appContext.GetServiceInstance(Of Services.Library)()
             Dim objectService As Services.ObjectCommon = appContext.GetServiceInstance(Of Services.ObjectCommon)()
-            Dim hyperlinkService As Services.Hyperlink = appContext.GetServiceInstance(Of Services.Hyperlink)()
 
             ' Setup and show progress form
             ProgressForm = New frmProgress
@@ -1316,7 +1308,6 @@ Public Class aitextrapi_maintenance
 
             Dim libraryService As Services.Library = appContext.GetServiceInstance(Of Services.Library)()
             Dim objectService As Services.ObjectCommon = appContext.GetServiceInstance(Of Services.ObjectCommon)()
-            Dim hyperlinkService As Services.Hyperlink = appContext.GetServiceInstance(Of Services.Hyperlink)()
 
             ' Setup and show progress form
             ProgressForm = New frmProgress
@@ -1465,7 +1456,6 @@ Public Class aitextrapi_maintenance
             Dim libraryService As Services.Library = appContext.GetServiceInstance(Of Services.Library)()
             Dim objectService As Services.ObjectCommon = appContext.GetServiceInstance(Of Services.ObjectCommon)()
             Dim variablesService As Services.Variable = appContext.GetServiceInstance(Of Services.Variable)()
-            Dim styleService As Services.Style = appContext.GetServiceInstance(Of Services.Style)()
 
 
             ' Setup and show progress form
@@ -1537,20 +1527,14 @@ Public Class aitextrapi_maintenance
                 ' The class-level counter is shared with the file reports, so it starts again here.
                 ObjectCount = 0
 
-                Dim variables = New List(Of Variable)
-
-                variables = variablesService.GetAll()
+                Dim variables As List(Of Variable) = variablesService.GetAll()
 
                 For Each VariableDTO As Variable In variables
                     Logs.WriteLogDebug(1, "Variable Name: " & VariableDTO.Name)
 
                     AppendCSV(VariableDTO.Name)
                     AppendCSV(VariableDTO.IsVariantCriteria)
-                    Dim ThisVariableType As VariableType
-
-                    ThisVariableType = VariableDTO.VariableType
-
-                    AppendCSV(ThisVariableType.ToString())
+                    AppendCSV(VariableDTO.VariableType.ToString())
                     AppendCSV(VariableDTO.Description)
                     ' For object variables the value is shown with the referenced object ID in
                     ' brackets, for example "Logo (1234)".
@@ -1830,7 +1814,6 @@ Public Class aitextrapi_maintenance
                     AppendCSV("Reading Objects From File name: " & ProcessObjectFromFileName) : WriteCSVFile()
                 End If
 
-                Dim FindAndReplaceTerm As String = frmBulkInsertContent.txtFindText.Text
                 ' Writes an empty line to separate the settings from the result table.
                 WriteCSVFile()
 
@@ -2879,11 +2862,6 @@ Public Class aitextrapi_maintenance
                 Exit Sub
             End If
 
-
-            'Can't retrieve find files in current folder.
-            Dim fileService As Services.File = appContext.GetServiceInstance(Of Services.File)()
-            Dim topicService As Services.Topic = appContext.GetServiceInstance(Of Services.Topic)()
-
             Dim frmReplace As New frmReplace
 
             If frmReplace.ShowDialog() = DialogResult.OK Then
@@ -3073,7 +3051,6 @@ Public Class aitextrapi_maintenance
 
             Dim libraryService As Services.Library = appContext.GetServiceInstance(Of Services.Library)()
             Dim objectService As Services.ObjectCommon = appContext.GetServiceInstance(Of Services.ObjectCommon)()
-            Dim hyperlinkService As Services.Hyperlink = appContext.GetServiceInstance(Of Services.Hyperlink)()
 
             ' Setup and show progress form
             ProgressForm = New frmProgress
@@ -3116,9 +3093,6 @@ Public Class aitextrapi_maintenance
             End If
 
 
-            'Can't retrieve find files in current folder.
-            Dim fileService As Services.File = appContext.GetServiceInstance(Of Services.File)()
-            Dim topicService As Services.Topic = appContext.GetServiceInstance(Of Services.Topic)()
             Dim VariableService As Services.Variable = appContext.GetServiceInstance(Of Services.Variable)()
 
             Dim frmBulkDelete As New frmBulkDelete
@@ -3238,7 +3212,6 @@ Public Class aitextrapi_maintenance
 
             Dim libraryService As Services.Library = appContext.GetServiceInstance(Of Services.Library)()
             Dim objectService As Services.ObjectCommon = appContext.GetServiceInstance(Of Services.ObjectCommon)()
-            Dim hyperlinkService As Services.Hyperlink = appContext.GetServiceInstance(Of Services.Hyperlink)()
 
             ' Setup and show progress form
             ProgressForm = New frmProgress
@@ -3279,12 +3252,6 @@ Public Class aitextrapi_maintenance
                 ProgressForm.btnClose.Enabled = True
                 Exit Sub
             End If
-
-
-            'Can't retrieve find files in current folder.
-            Dim fileService As Services.File = appContext.GetServiceInstance(Of Services.File)()
-            Dim topicService As Services.Topic = appContext.GetServiceInstance(Of Services.Topic)()
-            Dim VariableService As Services.Variable = appContext.GetServiceInstance(Of Services.Variable)()
 
             Dim bookService As Services.Book = appContext.GetServiceInstance(Of Services.Book)()
             'Get the description of the selected book.
@@ -3358,7 +3325,6 @@ Public Class aitextrapi_maintenance
                         If Not objectService.CheckExists(ObjectToAdd) Then
                             Logs.WriteLogDebug(1, "Object does not exist: " & ObjectToAdd)
                         Else
-                            Dim ThisObject As ObjectBrief = objectService.GetObjectBrief(ObjectToAdd)
                             Try
 
 

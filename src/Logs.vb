@@ -26,9 +26,7 @@ Public Module Logs
     ''' separator: "C:\Logs\" &amp; "run.log" gives "C:\Logs\run.log".
     ''' </summary>
     Public Function FullLogFileName(strLogFileName As String)
-        Dim FullName As Object = LogDir + strLogFileName
-
-        Return FullName
+        Return LogDir + strLogFileName
     End Function
 
     Public Sub ClearLog()

@@ -13,19 +13,19 @@ Imports AuthorIT.API.Enums
 Public Class ProcessBook
 
 #Region "Properties"
-    Public Property [BookObject] As AuthorIT.API.Dto.Book
-    Public Property [MatchStyles] As Boolean
-    Public Property [StyleType] As String
-    Public Property [MatchText] As String
-    Public Property [ExactMatch] As Boolean
-    Public Property [MatchCase] As Boolean
-    Public Property [FindStyleID] As Integer
-    Public Property [PublishingProfile] As ObjectBrief
-    Public Property [CreateNewBook] As Boolean
-    Public Property [NewBook] As AuthorIT.API.Dto.Book
-    Public Property [VariantCriteria] As List(Of AuthorIT.API.Dto.VariableAssignment)
+    Public Property BookObject As AuthorIT.API.Dto.Book
+    Public Property MatchStyles As Boolean
+    Public Property StyleType As String
+    Public Property MatchText As String
+    Public Property ExactMatch As Boolean
+    Public Property MatchCase As Boolean
+    Public Property FindStyleID As Integer
+    Public Property PublishingProfile As ObjectBrief
+    Public Property CreateNewBook As Boolean
+    Public Property NewBook As AuthorIT.API.Dto.Book
+    Public Property VariantCriteria As List(Of AuthorIT.API.Dto.VariableAssignment)
     Public Property IncludeVariantTopics As Boolean
-    Public Property [IncludeTopicText] As Boolean
+    Public Property IncludeTopicText As Boolean
 
 
 #End Region

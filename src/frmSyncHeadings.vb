@@ -133,7 +133,6 @@ Public Class frmSyncHeadings
         TestInputFieldChanged = False
         chkUpdateTopics.Checked = False
         txtSaveToFile.Text = My.Settings.DefSaveToFile
-        Dim CurrentDomainName As String = UCase(Environment.UserDomainName)
         If IsBrinevanPC() Then
             rdoFromTopicText.Visible = True
             chkToTopicText.Visible = True

@@ -27,11 +27,8 @@ Module ProcessFiles
     End Sub
 
     Public Sub SaveXMLFile(ByVal oDoc As XmlDocument, ByVal strOutputFile As String)
-        Dim strResultYES As String
-
-        strResultYES = strOutputFile
         Logs.WriteLog("Outputting XML file...")
-        oDoc.Save(strResultYES)
+        oDoc.Save(strOutputFile)
         Logs.WriteLog("Output complete.")
     End Sub
 

@@ -13,12 +13,10 @@ Module RegExFunctions
     Public Function GetRegExpResult(ByVal UseRegEx As Boolean, ByVal OriginalText As String, ByVal RegExFind As String, ByVal RegExReplace As String, ByRef MatchFound As Boolean) As String
         If UseRegEx = True Then
             'if user is using RegEx for find & replace
-            Dim strRegExFind As String = RegExFind
-            Dim strRegExReplace As String = RegExReplace
             'build Regex pattern
-            Dim oRegEx As Regex = New Regex(strRegExFind)
+            Dim oRegEx As Regex = New Regex(RegExFind)
             MatchFound = oRegEx.Matches(OriginalText).Count > 0
-            GetRegExpResult = oRegEx.Replace(OriginalText, strRegExReplace).Trim
+            GetRegExpResult = oRegEx.Replace(OriginalText, RegExReplace).Trim
         Else
             GetRegExpResult = OriginalText
         End If

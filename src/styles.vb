@@ -72,7 +72,7 @@ Module Styles
                 iCount = 1
                 For Each TextNode In TextNodes
                     Dim FoundText As Boolean
-                    Logs.WriteLogDebug(12, "    TextNode.InnerText.ToString: " & TextNode.InnerText.ToString)
+                    Logs.WriteLogDebug(12, "    TextNode.InnerText.ToString: " & TextNode.InnerText)
                     ' An empty FindText matches every element with the style. Exact match compares
                     ' the whole InnerText, partial match looks for a substring, and
                     ' CompareMethod.Text ignores case.
@@ -81,13 +81,13 @@ Module Styles
                             'match text exactly
                             If MatchCase Then
                                 'match case exactly
-                                If StrComp(TextNode.InnerText.ToString, FindText, CompareMethod.Binary) = 0 Then
+                                If StrComp(TextNode.InnerText, FindText, CompareMethod.Binary) = 0 Then
                                     FoundText = True
                                 Else
                                     FoundText = False
                                 End If
                             Else
-                                If StrComp(TextNode.InnerText.ToString, FindText, CompareMethod.Text) = 0 Then
+                                If StrComp(TextNode.InnerText, FindText, CompareMethod.Text) = 0 Then
                                     FoundText = True
                                 Else
                                     FoundText = False
@@ -97,13 +97,13 @@ Module Styles
                             'match partial text
                             If MatchCase Then
                                 'match case exactly
-                                If InStr(TextNode.InnerText.ToString, FindText, CompareMethod.Binary) > 0 Then
+                                If InStr(TextNode.InnerText, FindText, CompareMethod.Binary) > 0 Then
                                     FoundText = True
                                 Else
                                     FoundText = False
                                 End If
                             Else
-                                If InStr(TextNode.InnerText.ToString, FindText, CompareMethod.Text) > 0 Then
+                                If InStr(TextNode.InnerText, FindText, CompareMethod.Text) > 0 Then
                                     FoundText = True
                                 Else
                                     FoundText = False

@@ -1766,9 +1766,9 @@ Public Class aitextrapi_maintenance
                 AppendCSV("Content to Insert: " & GetEnumDescription(ContentToInsert) & ": " & ContentToInsert_TextOrObjectID) : WriteCSVFile()
 
                 'Insert Paragraph Style
-                Dim DebugInsertParaStyle As Object = frmBulkInsertContent.cmbNewParaStyle.SelectedValue
-                Logs.WriteLogDebug(1, "Insert Paragarph Style: " & frmBulkInsertContent.cmbNewParaStyle.Text & " (" & DebugInsertParaStyle & ")")
-                AppendCSV("Insert Paragarph Style: " & frmBulkInsertContent.cmbNewParaStyle.Text & " (" & DebugInsertParaStyle & ")") : WriteCSVFile()
+                Dim InsertParaStyle As Object = frmBulkInsertContent.cmbNewParaStyle.SelectedValue
+                Logs.WriteLogDebug(1, "Insert Paragarph Style: " & frmBulkInsertContent.cmbNewParaStyle.Text & " (" & InsertParaStyle & ")")
+                AppendCSV("Insert Paragarph Style: " & frmBulkInsertContent.cmbNewParaStyle.Text & " (" & InsertParaStyle & ")") : WriteCSVFile()
 
                 Dim MatchCase As Boolean = frmBulkInsertContent.chkMatchCase.Checked
                 Logs.WriteLogDebug(1, "Match Case: " & MatchCase)
@@ -1873,7 +1873,7 @@ Public Class aitextrapi_maintenance
                     Dim TopicTextXML As String = topicService.GetTopicTextXml(objb.ObjectId)
                     'Insert paragraphs.
                     Dim TopicUpdated As Boolean = False
-                    TopicXML.InsertContextIntoTopicText(TopicTextXML, TopicInsertPosition, ContentToInsert, FindText, MatchCase, MatchWholeWord, ContentToInsert_TextOrObjectID, DebugInsertParaStyle, TopicUpdated)
+                    TopicXML.InsertContextIntoTopicText(TopicTextXML, TopicInsertPosition, ContentToInsert, FindText, MatchCase, MatchWholeWord, ContentToInsert_TextOrObjectID, InsertParaStyle, TopicUpdated)
 
                     Logs.WriteLogDebug(2, "Topic Updated: " & TopicUpdated)
                     Logs.WriteLogDebug(2, " After: " & TopicTextXML)

@@ -31,7 +31,7 @@ Public Class frmBulkDelete
         ValidateForm = IsValid
     End Function
 
-    Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles txtIntroText.TextChanged
+    Private Sub txtIntroText_TextChanged(sender As Object, e As EventArgs) Handles txtIntroText.TextChanged
 
     End Sub
 

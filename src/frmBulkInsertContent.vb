@@ -18,7 +18,7 @@ Public Class frmBulkInsertContent
     Public FormParaStyles As Dictionary(Of Integer, String)
     Public FormCharStyles As Dictionary(Of Integer, String)
 
-    Private Sub frmFSReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmBulkInsertContent_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         If LimitedMode Then
             rdoProcessEntireLibrary.Enabled = False
@@ -400,7 +400,7 @@ Public Class frmBulkInsertContent
 
     End Sub
 
-    Private Sub chkExactMatch_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkMatchCase.CheckedChanged
+    Private Sub chkMatchCase_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkMatchCase.CheckedChanged
 
         SetFormFields()
 

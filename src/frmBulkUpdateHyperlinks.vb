@@ -175,7 +175,7 @@ Public Class frmBulkUpdateHyperlinks
     ''' An unrecognised scope setting leaves every radio button unchecked, which ValidateForm then
     ''' rejects.
     ''' </summary>
-    Private Sub frmFSReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmBulkUpdateHyperlinks_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         DoUpdate = False 'Initialize
         chkUpdateTopics.Checked = False
 

@@ -78,7 +78,7 @@ Public Class frmExternalFilesNotBeingUsedByFileObjects
   End Function
 
 
-  Private Sub frmFSReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+  Private Sub frmExternalFilesNotBeingUsedByFileObjects_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
     txtSaveToFile.Text = My.Settings.DefSaveToFile
     txtGraphicsSubFolder.Text = My.Settings.DefGraphicsSubFolder
 

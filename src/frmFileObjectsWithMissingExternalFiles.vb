@@ -43,7 +43,7 @@ Public Class frmFileObjectsWithMissingExternalFiles
         End If
     End Function
 
-    Private Sub frmFSReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFileObjectsWithMissingExternalFiles_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtSaveToFile.Text = My.Settings.DefSaveToFile
     End Sub
 

@@ -92,7 +92,7 @@ Public Class frmMarkUnusedObjects
 
 #End Region
 
-    Private Sub frmFSReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmMarkUnusedObjects_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.DoUpdate = False
         ' This box always starts unticked, unlike the choices restored from settings.
         chkUpdateTopics.Checked = False

@@ -128,7 +128,7 @@ Public Class frmSyncHeadings
 
     End Function
 
-    Private Sub frmFSReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSyncHeadings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         DoUpdate = False
         TestInputFieldChanged = False
         chkUpdateTopics.Checked = False
@@ -260,10 +260,10 @@ Public Class frmSyncHeadings
     Public Sub UpdateTestOutputFields()
         Dim RegExFind As String = txtRegExFind.Text
         Dim RegExReplace As String = txtRegExReplace.Text
-        Dim UseThisSource As Boolean
+        Dim MatchFound As Boolean
         ' This preview always applies the find and replace, whatever chkUseRegEx says. The
         ' combined preview below does follow the check box.
-        txtRegExTestOutput.Text = GetRegExpResult(True, txtRegExTestInput.Text, RegExFind, RegExReplace, UseThisSource)
+        txtRegExTestOutput.Text = GetRegExpResult(True, txtRegExTestInput.Text, RegExFind, RegExReplace, MatchFound)
         txtTestOutput.Text = GetNewHeading(chkUseRegEx.Checked, txtRegExTestInput.Text, RegExFind, RegExReplace, txtPrefixText.Text, txtSuffix.Text)
     End Sub
     Public Sub UpdateRegExFields()
